@@ -26,9 +26,9 @@ End Enum
 
 Public Enum BrdCompoundArray
     Simple = 1
-    Dual = 2
-    Complex = 3
-    Complex2 = 4
+    TwoSimple = 2
+    TwoDoubly = 3
+    FourSimple = 4
 End Enum
 
 Public Enum BType
