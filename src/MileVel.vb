@@ -114,7 +114,7 @@ Option Strict On
     ''' per-mode arrays, so at start the two can differ: ViewText reads False and TextAlign reads
     ''' MiddleLeft, while every mode draws its text centred and visible.
     ''' </summary>
-    Private Value_TextG As String                                       'Texte à afficher dans le contrôle
+    Private Value_TextG As String = ""                                  'Texte à afficher dans le contrôle
     Private Value_ViewTextG As Boolean                                  'True=Texte Visible
     Private Value_TextAlignG As System.Drawing.ContentAlignment = Drawing.ContentAlignment.MiddleLeft       'Alignement du Texte
     Private Value_TextColorG As Color = Color.Black                              'couleur du Texte
