@@ -21,6 +21,20 @@ Friend Module Host
         Return Picture
     End Function
 
+    Friend ReadOnly Hover As Color = Color.Blue
+    Friend ReadOnly Pressed As Color = Color.Lime
+
+    ''' <summary>
+    ''' A 100 x 40 button on a form, white when normal, with its own hover and pressed fills.
+    ''' </summary>
+    Function ThreeLooks() As MileVel.MileVel
+        Dim Button As New MileVel.MileVel
+        Button.FillColor2 = Hover
+        Button.FillColor3 = Pressed
+        Button.Size = New Size(100, 40)
+        Return OnForm(Button)
+    End Function
+
     Function Painted(Button As MileVel.MileVel) As Bitmap
         Dim Picture As New Bitmap(Button.Width, Button.Height)
         Button.DrawToBitmap(Picture, New Rectangle(0, 0, Button.Width, Button.Height))

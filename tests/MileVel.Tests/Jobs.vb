@@ -4,17 +4,6 @@
 ''' </summary>
 Public Class Jobs
 
-    Private Shared ReadOnly Hover As Color = Color.Blue
-    Private Shared ReadOnly Pressed As Color = Color.Lime
-
-    Private Shared Function ThreeLooks() As MileVel.MileVel
-        Dim Button As New MileVel.MileVel
-        Button.FillColor2 = Hover
-        Button.FillColor3 = Pressed
-        Button.Size = New Size(100, 40)
-        Return OnForm(Button)
-    End Function
-
     <Fact>
     Public Sub PaintDrawsFillBorderAndText()
         Dim Button As New MileVel.MileVel

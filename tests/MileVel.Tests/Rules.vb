@@ -48,11 +48,8 @@ Public Class Rules
 
     <Fact>
     Public Sub ModeFromCodeSetsTheToggleState()
-        Dim Button As New MileVel.MileVel
+        Dim Button = ThreeLooks()
         Button.SeeSaw = True
-        Button.FillColor3 = Color.Lime
-        Button.Size = New Size(100, 40)
-        OnForm(Button)
         Button.Mode = MileVel.BMode.Clicked
         Button.Mode = MileVel.BMode.MouseMove
         Mouse(Button, "OnMouseDown")
@@ -60,18 +57,15 @@ Public Class Rules
         Button.Mode = MileVel.BMode.Clicked
         Button.Mode = MileVel.BMode.Normal
         Mouse(Button, "OnMouseDown")
-        Looks(Color.Lime, Painted(Button), 50, 20)
+        Looks(Pressed, Painted(Button), 50, 20)
     End Sub
 
     <Fact>
     Public Sub HeldButtonKeepsItsPressedLookUntilReleasedOrLeft()
-        Dim Button As New MileVel.MileVel
-        Button.FillColor3 = Color.Lime
-        Button.Size = New Size(100, 40)
-        OnForm(Button)
+        Dim Button = ThreeLooks()
         Mouse(Button, "OnMouseDown")
         Mouse(Button, "OnMouseMove")
-        Looks(Color.Lime, Painted(Button), 50, 20)
+        Looks(Pressed, Painted(Button), 50, 20)
         Mouse(Button, "OnMouseLeave")
         Looks(Color.White, Painted(Button), 50, 20)
     End Sub
