@@ -2381,7 +2381,9 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
 
         ' Redraws at once with the new size. SetButton may grow the control again if it is smaller
         ' than twice the border width.
-        SetButton(Me.CreateGraphics(), CType(Value_Mode - 1, Int16), True)
+        Using g As Graphics = Me.CreateGraphics()
+            SetButton(g, CType(Value_Mode - 1, Int16), True)
+        End Using
 
     End Sub
 
@@ -2400,7 +2402,9 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 End If
                 ' Drawn with clearing because the previous mode's dashed border may still be on
                 ' screen.
-                SetButton(Me.CreateGraphics(), CType(Value_Mode - 1, Int16), True)
+                Using g As Graphics = Me.CreateGraphics()
+                    SetButton(g, CType(Value_Mode - 1, Int16), True)
+                End Using
             End If
             ' Set even when nothing was drawn, so later moves during the same hover do no work.
             ButtonOnMove = True
@@ -2420,7 +2424,9 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         Else
             Value_Mode = BMode.Normal
         End If
-        SetButton(Me.CreateGraphics(), CType(Value_Mode - 1, Int16), True)
+        Using g As Graphics = Me.CreateGraphics()
+            SetButton(g, CType(Value_Mode - 1, Int16), True)
+        End Using
         MyBase.OnMouseLeave(e)
 
     End Sub
@@ -2445,7 +2451,9 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             ' it.
             Value_Mode = BMode.Clicked
         End If
-        SetButton(Me.CreateGraphics(), CType(Value_Mode - 1, Int16), True)
+        Using g As Graphics = Me.CreateGraphics()
+            SetButton(g, CType(Value_Mode - 1, Int16), True)
+        End Using
         MyBase.OnMouseDown(mevent)
 
     End Sub
@@ -2462,7 +2470,9 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             Value_Mode = BMode.MouseMove
         End If
 
-        SetButton(Me.CreateGraphics(), CType(Value_Mode - 1, Int16), True)
+        Using g As Graphics = Me.CreateGraphics()
+            SetButton(g, CType(Value_Mode - 1, Int16), True)
+        End Using
         ' Click is raised here on every mouse-up over the control, whichever mouse button was
         ' used; the base mouse-up handler is not called.
         MyBase.OnClick(mevent) 'Est censé dire que CLICK=TRUE
@@ -2474,8 +2484,11 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
 #Region "Mise en forme du contrôle : Fonction"
 
     Private Sub SetButton(ByVal g As Graphics, ByVal n As Int16)
-        ' Used by the property setters: draws without first clearing the border band.
-        SetButton(g, n, False)
+        ' Used by the property setters: draws without first clearing the border band. Each setter
+        ' hands in a new Graphics from CreateGraphics, released here once drawn.
+        Using g
+            SetButton(g, n, False)
+        End Using
     End Sub
 
     ''' <summary>
