@@ -2473,9 +2473,9 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         Using g As Graphics = Me.CreateGraphics()
             SetButton(g, CType(Value_Mode - 1, Int16), True)
         End Using
-        ' Click is raised here on every mouse-up over the control, whichever mouse button was
-        ' used; the base mouse-up handler is not called.
-        MyBase.OnClick(mevent) 'Est censé dire que CLICK=TRUE
+        ' The base handler raises MouseUp, and Click only when the left button is released over
+        ' the control.
+        MyBase.OnMouseUp(mevent) 'Est censé dire que CLICK=TRUE
 
 
     End Sub

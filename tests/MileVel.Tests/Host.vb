@@ -82,10 +82,12 @@ Friend Module Host
     End Function
 
     ''' <summary>
-    ''' Calls OnMouseMove, OnMouseDown, OnMouseUp or OnMouseLeave of the button.
+    ''' Calls OnMouseMove, OnMouseDown, OnMouseUp or OnMouseLeave of the button, with the left button
+    ''' at (5, 5) unless told otherwise. A press captures the mouse first, as Windows Forms does.
     ''' </summary>
-    Sub Mouse(Button As MileVel.MileVel, Handler As String)
-        Dim Args As Object = If(Handler = "OnMouseLeave", EventArgs.Empty, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+    Sub Mouse(Button As MileVel.MileVel, Handler As String, Optional Which As MouseButtons = MouseButtons.Left, Optional X As Integer = 5)
+        Dim Args As Object = If(Handler = "OnMouseLeave", EventArgs.Empty, New MouseEventArgs(Which, 1, X, 5, 0))
+        If Handler = "OnMouseDown" Then Button.Capture = True
         GetType(Control).GetMethod(Handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Button, {Args})
     End Sub
 

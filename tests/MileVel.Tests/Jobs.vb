@@ -144,6 +144,11 @@ Public Class Jobs
         Mouse(Button, "OnMouseUp")
         Looks(Hover, Painted(Button), 50, 20)
         Assert.Equal(1, Clicks)
+        Mouse(Button, "OnMouseDown")
+        Mouse(Button, "OnMouseUp", X:=150)
+        Mouse(Button, "OnMouseDown", MouseButtons.Right)
+        Mouse(Button, "OnMouseUp", MouseButtons.Right)
+        Assert.Equal(1, Clicks)
         Mouse(Button, "OnMouseLeave")
         Looks(Color.White, Painted(Button), 50, 20)
     End Sub
