@@ -2384,6 +2384,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         Using g As Graphics = Me.CreateGraphics()
             SetButton(g, CType(Value_Mode - 1, Int16), True)
         End Using
+        MyBase.OnResize(e)
 
     End Sub
 
