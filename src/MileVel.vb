@@ -2561,6 +2561,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         ' Drawing order matters: fill, then image, then border, then text, then the 3D edges. Each
         ' layer paints over the previous one, so the border can cover the edge of a large image.
         g.FillRectangle(Brsh, R)                                            'Remplissage de la zone interieurs du controle
+        Brsh.Dispose()
 
         'Insertion de l'image
         If Not IsNothing(Value_Image(n)) Then
@@ -2623,6 +2624,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                     ' Same half-pen-width rectangle as the flat border in SetBorder, so the
                     ' background stroke lies exactly under the border stroke.
                     g.DrawRectangle(BackgroundBorder, New Rectangle(CType(Int((Value_BorderSize(n) / 2)), Int32), CType(Int((Value_BorderSize(n) / 2)), Int32), Me.Width - Value_BorderSize(n), Me.Height - Value_BorderSize(n)))
+                    BackgroundBorder.Dispose()
                 End If
             End If
         End If
@@ -2647,12 +2649,14 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 Dim PenWhite As Pen = New Pen(Color.White, 1)
                 g.DrawLine(PenWhite, 0, 0, CType(Me.Width - 1, Int32), 0)
                 g.DrawLine(PenWhite, 0, 0, 0, CType(Me.Height - 1, Int32))
+                PenWhite.Dispose()
 
                 Dim PenGray As Pen = New Pen(Color.Gray, 1)
                 g.DrawLine(PenGray, 0, CType((Me.Height) - 1, Int32), CType(Me.Width - 1, Int32), CType(Me.Height - 1, Int32))                  'Ligne du bas
                 g.DrawLine(PenGray, CType(Me.Width - 2, Int32), 0, CType(Me.Width - 2, Int32), CType(Me.Height - 1, Int32))
                 g.DrawLine(PenGray, CType(Me.Width - 1, Int32), 0, CType(Me.Width - 1, Int32), CType(Me.Height - 1, Int32))
                 g.DrawLine(PenGray, CType(Me.Width - 2, Int32), 0, CType(Me.Width - 2, Int32), CType(Me.Height - 1, Int32))
+                PenGray.Dispose()
 
             Else                                                    'Le bouton est enfoncé
 
@@ -2664,6 +2668,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 PenBlack.Color = Color.White
                 g.DrawLine(PenBlack, 1, CType(Me.Height - 2, Int32), CType(Me.Width - 2, Int32), CType(Me.Height - 2, Int32))  'Ligne du bas
                 g.DrawLine(PenBlack, CType(Me.Width - 2, Int32), 1, CType(Me.Width - 2, Int32), CType(Me.Height - 2, Int32))
+                PenBlack.Dispose()
             End If
         End If
     End Sub
@@ -2697,6 +2702,8 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 ' border color.
                 BrrdPencil = New System.Drawing.Drawing2D.HatchBrush(Value_BorderHatchStyle(n), Value_BorderBrushColor(n), Value_BorderColor(n))
                 Pen = New Pen(BrrdPencil, Value_BorderSize(n))
+                ' The pen keeps its own copy of the brush.
+                BrrdPencil.Dispose()
             Case BrdType.Gradiant
                 Dim rect As New Rectangle
                 rect = R
@@ -2706,6 +2713,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 rect.Inflate(CType(Int(Value_BorderSize(n) / 2) + 1, Int32), CType(Int(Value_BorderSize(n) / 2) + 1, Int32))
                 Dim BrrdPencil As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Value_BorderColor(n), Value_BorderBrushColor(n), CType(Value_BorderGradiantDegree(n), Single))
                 Pen = New Pen(BrrdPencil, Value_BorderSize(n))
+                BrrdPencil.Dispose()
         End Select
 
 
@@ -2745,6 +2753,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 Pen.CompoundArray = t
                 g.DrawRectangle(Pen, R)
         End Select
+        Pen.Dispose()
     End Sub
 
     ''' <summary>
@@ -2816,11 +2825,14 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         Dim rectf As RectangleF = New RectangleF(PosXText, PosYText, WidthText, HeightText) 'Rentre dans un rectangle le texte a afficher 
 
         ' A new brush in the slot's text color is made for each draw.
+        Dim TextBrush As New SolidBrush(Value_TextColor(n))
         g.DrawString(StringText, _
         Value_TextFont(n), _
-        New SolidBrush(Value_TextColor(n)), _
+        TextBrush, _
         rectf, _
         sf)
+        TextBrush.Dispose()
+        sf.Dispose()
 
 
     End Sub
