@@ -1,16 +1,9 @@
-Imports System
-Imports System.Drawing.BufferedGraphicsManager
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Printing
-Imports System.Windows.Forms
-
-
 ''' <summary>
 ''' Values start at 1, so an unassigned field of this type holds 0, which matches no member.
 ''' </summary>
 Public Enum BMode
-    [Normal] = 1
-    [MouseMove] = 2
+    Normal = 1
+    MouseMove = 2
     Clicked = 3
 End Enum
 Public Enum BrdType
@@ -32,7 +25,7 @@ Public Enum BrdCompoundArray
 End Enum
 
 Public Enum BType
-    [Flat] = 1
+    Flat = 1
     ThreeD = 2
 
 End Enum
