@@ -63,11 +63,7 @@ Option Strict On
     Private Value_BorderCompoundArrayG As BrdCompoundArray = BrdCompoundArray.Simple
     Private Value_BorderDashCapG As System.Drawing.Drawing2D.DashCap = Drawing2D.DashCap.Flat
     Private Value_BorderDashStyleG As System.Drawing.Drawing2D.DashStyle = Drawing2D.DashStyle.Solid
-    ''' <summary>
-    ''' Holds the dash offset as a plain integer in a DashCap-typed field. BorderDashOffset reads it
-    ''' back with CType, so it round-trips within the clamped range of -100 to 100.
-    ''' </summary>
-    Private Value_BorderDashOffsetG As System.Drawing.Drawing2D.DashCap = Drawing2D.DashCap.Flat
+    Private Value_BorderDashOffsetG As Int16
     Private Value_BorderHatchStyleG As Drawing2D.HatchStyle = Drawing2D.HatchStyle.BackwardDiagonal
     Private Value_BorderGradiantDegreeG As Int16 = 45
     ''' <summary>
@@ -82,7 +78,7 @@ Option Strict On
     Private Value_BorderCompoundArray() As BrdCompoundArray = New BrdCompoundArray() {BrdCompoundArray.Simple, BrdCompoundArray.Simple, BrdCompoundArray.Simple}
     Private Value_BorderDashCap() As System.Drawing.Drawing2D.DashCap = New Drawing2D.DashCap() {Drawing2D.DashCap.Flat, Drawing2D.DashCap.Flat, Drawing2D.DashCap.Flat}
     Private Value_BorderDashStyle() As System.Drawing.Drawing2D.DashStyle = New Drawing2D.DashStyle() {Drawing2D.DashStyle.Solid, Drawing2D.DashStyle.Solid, Drawing2D.DashStyle.Solid}
-    Private Value_BorderDashOffset() As System.Drawing.Drawing2D.DashCap = New Drawing2D.DashCap() {Drawing2D.DashCap.Flat, Drawing2D.DashCap.Flat, Drawing2D.DashCap.Flat}
+    Private Value_BorderDashOffset() As Int16 = New Int16() {0, 0, 0}
     Private Value_BorderHatchStyle() As Drawing2D.HatchStyle = New Drawing2D.HatchStyle() {Drawing2D.HatchStyle.BackwardDiagonal, Drawing2D.HatchStyle.BackwardDiagonal, Drawing2D.HatchStyle.BackwardDiagonal}
     Private Value_BorderGradiantDegree() As Int16 = New Int16() {45, 45, 45}
 
@@ -326,18 +322,18 @@ Option Strict On
     <System.ComponentModel.Category("Bordure"), System.ComponentModel.Description("Détermine le tracé de la bordure")> _
         Public Property BorderDashOffset() As Int16
         Get
-            Return CType(Value_BorderDashOffsetG, Int16)
+            Return Value_BorderDashOffsetG
         End Get
         Set(ByVal Value As Int16)
             ' The offset is held to -100 through 100 before it is stored.
             If Value < -100 Then Value = -100
             If Value > 100 Then Value = 100
-            Value_BorderDashOffsetG = CType(Value, Drawing2D.DashCap)
+            Value_BorderDashOffsetG = Value
             If Not SetSpecific Then
                 SetGeneral = True
-                Me.BorderDashOffset1 = CType(Value_BorderDashOffsetG, Int16)
-                Me.BorderDashOffset2 = CType(Value_BorderDashOffsetG, Int16)
-                Me.BorderDashOffset3 = CType(Value_BorderDashOffsetG, Int16)
+                Me.BorderDashOffset1 = Value_BorderDashOffsetG
+                Me.BorderDashOffset2 = Value_BorderDashOffsetG
+                Me.BorderDashOffset3 = Value_BorderDashOffsetG
                 SetGeneral = False
                 SetButton(Me.CreateGraphics(), CType(Value_Mode - 1, Int16))
             End If
@@ -566,13 +562,13 @@ Option Strict On
     <System.ComponentModel.Category("Bordure"), System.ComponentModel.Description("Détermine le tracé de la bordure")> _
         Public Property BorderDashOffset1() As Int16
         Get
-            Return CType(Value_BorderDashOffset(0), Int16)
+            Return Value_BorderDashOffset(0)
         End Get
         Set(ByVal Value As Int16)
             ' The same -100 to 100 limit as the general offset, so every mode stays within range.
             If Value < -100 Then Value = -100
             If Value > 100 Then Value = 100
-            Value_BorderDashOffset(0) = CType(Value, Drawing2D.DashCap)
+            Value_BorderDashOffset(0) = Value
             If Value_Mode = BMode.Normal Then
                 If Not SetGeneral Then
                     SetSpecific = True
@@ -797,12 +793,12 @@ Option Strict On
     <System.ComponentModel.Category("Bordure"), System.ComponentModel.Description("Détermine le tracé de la bordure")> _
         Public Property BorderDashOffset2() As Int16
         Get
-            Return CType(Value_BorderDashOffset(1), Int16)
+            Return Value_BorderDashOffset(1)
         End Get
         Set(ByVal Value As Int16)
             If Value < -100 Then Value = -100
             If Value > 100 Then Value = 100
-            Value_BorderDashOffset(1) = CType(Value, Drawing2D.DashCap)
+            Value_BorderDashOffset(1) = Value
             If Value_Mode = BMode.MouseMove Then
                 If Not SetGeneral Then
                     SetSpecific = True
@@ -1027,12 +1023,12 @@ Option Strict On
     <System.ComponentModel.Category("Bordure"), System.ComponentModel.Description("Détermine le tracé de la bordure")> _
         Public Property BorderDashOffset3() As Int16
         Get
-            Return CType(Value_BorderDashOffset(2), Int16)
+            Return Value_BorderDashOffset(2)
         End Get
         Set(ByVal Value As Int16)
             If Value < -100 Then Value = -100
             If Value > 100 Then Value = 100
-            Value_BorderDashOffset(2) = CType(Value, Drawing2D.DashCap)
+            Value_BorderDashOffset(2) = Value
             If Value_Mode = BMode.Clicked Then
                 If Not SetGeneral Then
                     SetSpecific = True
@@ -2721,9 +2717,8 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         ' dash pattern is set on this pen.
         Pen.DashStyle = Value_BorderDashStyle(n)
         Pen.DashCap = Value_BorderDashCap(n)
-        ' The stored offset is the integer the setter clamped to -100 to 100, passed on as a
-        ' Single.
-        Pen.DashOffset = CType(Value_BorderDashOffset(n), Single)
+        ' The stored offset is the integer the setter clamped to -100 to 100.
+        Pen.DashOffset = Value_BorderDashOffset(n)
 
         ' A compound array lists band edges as fractions of the pen width, in pairs of start and
         ' end, ascending from 0 to 1. Each pair draws one line within the stroke.
