@@ -2295,12 +2295,12 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             ' properties, and SetSpecific keeps each copy from spreading to the other modes or
             ' redrawing. The general border and fill values are left as they were.
             SetSpecific = True
-            Text = Value_Text(CType(Value_Mode - 1, Integer))
-            TextFont = Value_TextFont(CType(Value_Mode - 1, Integer))
-            TextColor = Value_TextColor(CType(Value_Mode - 1, Integer))
-            TextAlign = Value_TextAlign(CType(Value_Mode - 1, Integer))
-            ViewText = Value_ViewText(CType(Value_Mode - 1, Integer))
-            Image = Value_Image(CType(Value_Mode - 1, Integer))
+            Text = Value_Text(Value_Mode - 1)
+            TextFont = Value_TextFont(Value_Mode - 1)
+            TextColor = Value_TextColor(Value_Mode - 1)
+            TextAlign = Value_TextAlign(Value_Mode - 1)
+            ViewText = Value_ViewText(Value_Mode - 1)
+            Image = Value_Image(Value_Mode - 1)
             SetSpecific = False
             ' Value - 1 must be 0, 1 or 2, so only the three defined modes can be set; any other
             ' value throws when the arrays are indexed above.
@@ -2619,7 +2619,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                     Dim BackgroundBorder As Pen = New Pen(Me.BackColor, BrdSize)
                     ' Same half-pen-width rectangle as the flat border in SetBorder, so the
                     ' background stroke lies exactly under the border stroke.
-                    g.DrawRectangle(BackgroundBorder, New Rectangle(CType(Int((Value_BorderSize(n) / 2)), Int32), CType(Int((Value_BorderSize(n) / 2)), Int32), Me.Width - Value_BorderSize(n), Me.Height - Value_BorderSize(n)))
+                    g.DrawRectangle(BackgroundBorder, New Rectangle(Value_BorderSize(n) \ 2, Value_BorderSize(n) \ 2, Me.Width - Value_BorderSize(n), Me.Height - Value_BorderSize(n)))
                     BackgroundBorder.Dispose()
                 End If
             End If
@@ -2643,15 +2643,15 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             ' bottom and right, one pixel wide, drawn over the border.
             If n = 0 Or n = 1 Then                                 'Si le bouton n'est pas enfoncé
                 Dim PenWhite As Pen = New Pen(Color.White, 1)
-                g.DrawLine(PenWhite, 0, 0, CType(Me.Width - 1, Int32), 0)
-                g.DrawLine(PenWhite, 0, 0, 0, CType(Me.Height - 1, Int32))
+                g.DrawLine(PenWhite, 0, 0, Me.Width - 1, 0)
+                g.DrawLine(PenWhite, 0, 0, 0, Me.Height - 1)
                 PenWhite.Dispose()
 
                 Dim PenGray As Pen = New Pen(Color.Gray, 1)
-                g.DrawLine(PenGray, 0, CType((Me.Height) - 1, Int32), CType(Me.Width - 1, Int32), CType(Me.Height - 1, Int32))                  'Ligne du bas
-                g.DrawLine(PenGray, CType(Me.Width - 2, Int32), 0, CType(Me.Width - 2, Int32), CType(Me.Height - 1, Int32))
-                g.DrawLine(PenGray, CType(Me.Width - 1, Int32), 0, CType(Me.Width - 1, Int32), CType(Me.Height - 1, Int32))
-                g.DrawLine(PenGray, CType(Me.Width - 2, Int32), 0, CType(Me.Width - 2, Int32), CType(Me.Height - 1, Int32))
+                g.DrawLine(PenGray, 0, Me.Height - 1, Me.Width - 1, Me.Height - 1)                  'Ligne du bas
+                g.DrawLine(PenGray, Me.Width - 2, 0, Me.Width - 2, Me.Height - 1)
+                g.DrawLine(PenGray, Me.Width - 1, 0, Me.Width - 1, Me.Height - 1)
+                g.DrawLine(PenGray, Me.Width - 2, 0, Me.Width - 2, Me.Height - 1)
                 PenGray.Dispose()
 
             Else                                                    'Le bouton est enfoncé
@@ -2659,11 +2659,11 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 ' Sunken look for the pressed state: a black frame around the whole control, then
                 ' a white line one pixel inside along the bottom and right.
                 Dim PenBlack As Pen = New Pen(Color.Black, 1)
-                g.DrawRectangle(PenBlack, 0, 0, CType(Me.Width - 1, Int32), CType(Me.Height - 1, Int32))
+                g.DrawRectangle(PenBlack, 0, 0, Me.Width - 1, Me.Height - 1)
                 ' The same pen is reused with its color changed to white for the inner lines.
                 PenBlack.Color = Color.White
-                g.DrawLine(PenBlack, 1, CType(Me.Height - 2, Int32), CType(Me.Width - 2, Int32), CType(Me.Height - 2, Int32))  'Ligne du bas
-                g.DrawLine(PenBlack, CType(Me.Width - 2, Int32), 1, CType(Me.Width - 2, Int32), CType(Me.Height - 2, Int32))
+                g.DrawLine(PenBlack, 1, Me.Height - 2, Me.Width - 2, Me.Height - 2)  'Ligne du bas
+                g.DrawLine(PenBlack, Me.Width - 2, 1, Me.Width - 2, Me.Height - 2)
                 PenBlack.Dispose()
             End If
         End If
@@ -2677,13 +2677,13 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         Dim R As Rectangle                                                  'Mise en forme: Couleur de la bordure du Controle
         If Value_Type = BType.Flat Then
             ' A pen stroke is centred on the rectangle, so the rectangle is inset by half the pen
-            ' width to keep the whole stroke inside the control. Int floors the half: size 5 gives
+            ' width to keep the whole stroke inside the control. Halving rounds down: size 5 gives
             ' an inset of 2 and a rectangle Width - 5 by Height - 5.
-            R = New Rectangle(CType(Int(Value_BorderSize(n) / 2), Int32), CType(Int(Value_BorderSize(n) / 2), Int32), Me.Width - Value_BorderSize(n), Me.Height - Value_BorderSize(n))
+            R = New Rectangle(Value_BorderSize(n) \ 2, Value_BorderSize(n) \ 2, Me.Width - Value_BorderSize(n), Me.Height - Value_BorderSize(n))
         Else
             ' In 3D mode the border moves one more pixel in and shrinks by three, leaving the
             ' outer pixel row and column (two on the right) for the 3D lines drawn afterwards.
-            R = New Rectangle(CType(Int(Value_BorderSize(n) / 2) + 1, Int32), CType(Int(Value_BorderSize(n) / 2) + 1, Int32), Me.Width - Value_BorderSize(n) - 3, Me.Height - Value_BorderSize(n) - 3)
+            R = New Rectangle(Value_BorderSize(n) \ 2 + 1, Value_BorderSize(n) \ 2 + 1, Me.Width - Value_BorderSize(n) - 3, Me.Height - Value_BorderSize(n) - 3)
         End If
 
         Dim Pen As Pen
@@ -2706,8 +2706,8 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 ' The gradient rectangle is grown by half the pen width plus one on each side so
                 ' that the blend covers the full thickness of the stroke, not just its centre
                 ' line.
-                rect.Inflate(CType(Int(Value_BorderSize(n) / 2) + 1, Int32), CType(Int(Value_BorderSize(n) / 2) + 1, Int32))
-                Dim BrrdPencil As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Value_BorderColor(n), Value_BorderBrushColor(n), CType(Value_BorderGradiantDegree(n), Single))
+                rect.Inflate(Value_BorderSize(n) \ 2 + 1, Value_BorderSize(n) \ 2 + 1)
+                Dim BrrdPencil As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Value_BorderColor(n), Value_BorderBrushColor(n), Value_BorderGradiantDegree(n))
                 Pen = New Pen(BrrdPencil, Value_BorderSize(n))
                 BrrdPencil.Dispose()
         End Select
@@ -2730,12 +2730,12 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             Case BrdCompoundArray.TwoSimple
                 ' Two lines: one 20% and one 50% of the pen width, with a 30% gap between them.
                 ' With BorderSize 10 that gives 2 px, a 3 px gap, then 5 px.
-                Dim t() As [Single] = New [Single]() {0.0F, 0.2F, 0.5F, 1.0F}
+                Dim t() As Single = New Single() {0.0F, 0.2F, 0.5F, 1.0F}
                 Pen.CompoundArray = t
                 g.DrawRectangle(Pen, R)
             Case BrdCompoundArray.TwoDoubly
                 ' Four lines of 10%, 20%, 30% and 10% of the width, separated by 10% gaps.
-                Dim t() As [Single] = New [Single]() {0.0F, 0.1F, 0.2F, 0.4F, 0.5F, 0.8F, 0.9F, 1.0F}
+                Dim t() As Single = New Single() {0.0F, 0.1F, 0.2F, 0.4F, 0.5F, 0.8F, 0.9F, 1.0F}
                 Pen.Alignment = Drawing2D.PenAlignment.Center
                 Pen.CompoundArray = t
                 g.DrawRectangle(Pen, R)
@@ -2743,7 +2743,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 ' Four lines in thirteenths of the width: bands 0-1, 2-4, 5-8 and 9-13 give line
                 ' widths 1, 2, 3 and 4 with a one-thirteenth gap between each. With BorderSize 13
                 ' each unit is one pixel.
-                Dim t() As [Single] = New [Single]() {0.0F, 1 / 13, 2 / 13, 4 / 13, 5 / 13, 8 / 13, 9 / 13, 1.0F}
+                Dim t() As Single = New Single() {0.0F, 1 / 13, 2 / 13, 4 / 13, 5 / 13, 8 / 13, 9 / 13, 1.0F}
                 Pen.Alignment = Drawing2D.PenAlignment.Center
                 Pen.CompoundArray = t
                 g.DrawRectangle(Pen, R)
@@ -2790,7 +2790,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             Case ContentAlignment.TopLeft, ContentAlignment.MiddleLeft, ContentAlignment.BottomLeft
                 ' The same offsets as the image: one pixel after the border on the left, two
                 ' pixels before it on the right.
-                PosXText = CType(BrdSize + 1, Int16)
+                PosXText = BrdSize + 1
             Case ContentAlignment.TopCenter, ContentAlignment.MiddleCenter, ContentAlignment.BottomCenter
                 ' Example: width 100 and a measured width of 40.5 give 29.75. Unlike the image,
                 ' text positions are not pinned at 0, so text wider than the control starts left
@@ -2802,7 +2802,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
 
         Select Case Value_TextAlign(n)
             Case ContentAlignment.TopLeft, ContentAlignment.TopCenter, ContentAlignment.TopRight
-                PosYText = CType(BrdSize + 1, Int16)
+                PosYText = BrdSize + 1
             Case ContentAlignment.MiddleLeft, ContentAlignment.MiddleCenter, ContentAlignment.MiddleRight
                 ' Vertical centring uses the full control height, ignoring the border.
                 PosYText = (Me.Height - SSz.Height) / 2
