@@ -2521,11 +2521,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         ' exactly the border band around it.
         R = New Rectangle(BrdSize, BrdSize, W, H)                           'Le rectangle de remplissage démarre du bord interieure du controle
 
-        'Variables pour le gradiant
-        Dim Coll As Color
-        Dim Coul As Color
         Dim F1, F2 As Int16
-        Dim Ang As Int16
         Dim Brsh As Brush = Nothing                                         'Mise en forme: Couleur de remplissage du Controle
         ' Each FillType value needs a case here; an unmatched value leaves Brsh as Nothing and
         ' FillRectangle throws.
@@ -2537,20 +2533,15 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 Brsh = New System.Drawing.Drawing2D.HatchBrush(Value_FillHatchStyle(n), Value_FillBrushColor(n), Value_FillColor(n))
             Case FillType.Gradiant                                          'Si le remplissage est un gradiant
 
-                ' The angle is the one already limited to -360 to 360 by the setters.
-                Ang = Value_FillGradiantDegree(n)
-
                 Dim Rect As Rectangle                                       'Mise en forme: Couleur de la bordure du Controle
                 ' The gradient rectangle starts one pixel before the fill and is one pixel wider
                 ' and taller, so the blend reaches the fill edges. For 100 x 40 with border 2:
                 ' Rect (1, 1, 97, 37) against fill (2, 2, 96, 36). Its size is at least 1 x 1
                 ' because of the minimum size enforced above.
                 Rect = New Rectangle(BrdSize - 1, BrdSize - 1, Me.Width - (2 * BrdSize) + 1, Me.Height - (2 * BrdSize) + 1)
-                Coll = Value_FillColor(n)
-                Coul = Value_FillBrushColor(n)                       'Couleur de remplissage en mode NORMAL
-                ' The blend runs from the fill color to the brush color at Ang degrees, which the
-                ' setters keep within -360 to 360.
-                Brsh = New Drawing2D.LinearGradientBrush(Rect, Coll, Coul, Ang)
+                ' The blend runs from the fill color to the brush color at the fill angle, which
+                ' the setters keep within -360 to 360.
+                Brsh = New Drawing2D.LinearGradientBrush(Rect, Value_FillColor(n), Value_FillBrushColor(n), Value_FillGradiantDegree(n))
 
         End Select
 
@@ -2701,8 +2692,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 ' The pen keeps its own copy of the brush.
                 BrrdPencil.Dispose()
             Case BrdType.Gradiant
-                Dim rect As New Rectangle
-                rect = R
+                Dim rect As Rectangle = R
                 ' The gradient rectangle is grown by half the pen width plus one on each side so
                 ' that the blend covers the full thickness of the stroke, not just its centre
                 ' line.
@@ -2759,8 +2749,6 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
 
         Dim PosYText As Single
         Dim PosXText As Single
-        Dim HeightText As Single
-        Dim WidthText As Single
         Dim BrdSize As Int16
         ' Same border width rule as SetButton, so the text offsets match the image offsets.
         If Value_ViewBorder(n) = False Then
@@ -2778,9 +2766,6 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         ' The measured size becomes the layout rectangle, so the text is placed by its own extent
         ' and not by the control's text area.
         SSz = g.MeasureString(StringText, Value_TextFont(n))    'Donne les dimensions en pixel du texte
-
-        WidthText = SSz.Width                                   'Longueur du texte
-        HeightText = SSz.Height                                 'Largeur du texte
 
         Dim sf As System.Drawing.StringFormat = New System.Drawing.StringFormat
         ' Centring inside a rectangle that is exactly as wide as the measured text barely moves
@@ -2817,7 +2802,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             PosYText = PosYText + 1
         End If
 
-        Dim rectf As RectangleF = New RectangleF(PosXText, PosYText, WidthText, HeightText) 'Rentre dans un rectangle le texte a afficher 
+        Dim rectf As RectangleF = New RectangleF(PosXText, PosYText, SSz.Width, SSz.Height) 'Rentre dans un rectangle le texte a afficher 
 
         ' A new brush in the slot's text color is made for each draw.
         Dim TextBrush As New SolidBrush(Value_TextColor(n))
