@@ -2521,16 +2521,16 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         ' exactly the border band around it.
         R = New Rectangle(BrdSize, BrdSize, W, H)                           'Le rectangle de remplissage démarre du bord interieure du controle
 
-        Dim F1, F2 As Int16
-        Dim Brsh As Brush = Nothing                                         'Mise en forme: Couleur de remplissage du Controle
-        ' Each FillType value needs a case here; an unmatched value leaves Brsh as Nothing and
-        ' FillRectangle throws.
+        Dim ImageX, ImageY As Int16
+        Dim FillBrush As Brush = Nothing                                    'Mise en forme: Couleur de remplissage du Controle
+        ' Each FillType value needs a case here; an unmatched value leaves FillBrush as Nothing
+        ' and FillRectangle throws.
         Select Case Value_FillType(n)
             Case FillType.Simple
-                Brsh = New SolidBrush(Value_FillColor(n))                       'Couleur de remplissage en mode NORMAL
+                FillBrush = New SolidBrush(Value_FillColor(n))                  'Couleur de remplissage en mode NORMAL
             Case FillType.HatchBrush
                 ' The hatch lines use the brush color and the gaps use the fill color.
-                Brsh = New System.Drawing.Drawing2D.HatchBrush(Value_FillHatchStyle(n), Value_FillBrushColor(n), Value_FillColor(n))
+                FillBrush = New System.Drawing.Drawing2D.HatchBrush(Value_FillHatchStyle(n), Value_FillBrushColor(n), Value_FillColor(n))
             Case FillType.Gradiant                                          'Si le remplissage est un gradiant
 
                 Dim Rect As Rectangle                                       'Mise en forme: Couleur de la bordure du Controle
@@ -2541,14 +2541,14 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 Rect = New Rectangle(BrdSize - 1, BrdSize - 1, Me.Width - (2 * BrdSize) + 1, Me.Height - (2 * BrdSize) + 1)
                 ' The blend runs from the fill color to the brush color at the fill angle, which
                 ' the setters keep within -360 to 360.
-                Brsh = New Drawing2D.LinearGradientBrush(Rect, Value_FillColor(n), Value_FillBrushColor(n), Value_FillGradiantDegree(n))
+                FillBrush = New Drawing2D.LinearGradientBrush(Rect, Value_FillColor(n), Value_FillBrushColor(n), Value_FillGradiantDegree(n))
 
         End Select
 
         ' Drawing order matters: fill, then image, then border, then text, then the 3D edges. Each
         ' layer paints over the previous one, so the border can cover the edge of a large image.
-        g.FillRectangle(Brsh, R)                                            'Remplissage de la zone interieurs du controle
-        Brsh.Dispose()
+        g.FillRectangle(FillBrush, R)                                       'Remplissage de la zone interieurs du controle
+        FillBrush.Dispose()
 
         'Insertion de l'image
         If Not IsNothing(Value_Image(n)) Then
@@ -2557,43 +2557,43 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 Case ContentAlignment.TopLeft, ContentAlignment.MiddleLeft, ContentAlignment.BottomLeft
                     ' Left alignment leaves one pixel after the border. Example, width 100, border
                     ' 2, image 32: left 3, centre 34, right 64.
-                    F1 = CType(BrdSize + 1, Int16)
+                    ImageX = CType(BrdSize + 1, Int16)
                 Case ContentAlignment.TopCenter, ContentAlignment.MiddleCenter, ContentAlignment.BottomCenter
                     ' The centre ignores the border width. The conversion from Double rounds
                     ' halves to even: (100 - 31) / 2 = 34.5 gives 34.
-                    F1 = CType((Me.Width - Value_ImageWidth(n)) / 2, Int16)
+                    ImageX = CType((Me.Width - Value_ImageWidth(n)) / 2, Int16)
                 Case ContentAlignment.TopRight, ContentAlignment.MiddleRight, ContentAlignment.BottomRight
                     ' The right edge keeps two pixels between the image and the border.
-                    F1 = CType((Me.Width - BrdSize) - Value_ImageWidth(n) - 2, Int16)
+                    ImageX = CType((Me.Width - BrdSize) - Value_ImageWidth(n) - 2, Int16)
             End Select
             'Calcul de la position de depart en Y
             Select Case Value_ImageAlign(n)
                 Case ContentAlignment.TopLeft, ContentAlignment.TopCenter, ContentAlignment.TopRight
                     ' Top alignment leaves one pixel below the top border.
-                    F2 = CType(BrdSize + 1, Int16)
+                    ImageY = CType(BrdSize + 1, Int16)
                 Case ContentAlignment.MiddleLeft, ContentAlignment.MiddleCenter, ContentAlignment.MiddleRight
                     ' Vertical centring follows the same rule as the horizontal one, from the full
                     ' control height.
-                    F2 = CType((Me.Height - Value_ImageHeight(n)) / 2, Int16)
+                    ImageY = CType((Me.Height - Value_ImageHeight(n)) / 2, Int16)
                 Case ContentAlignment.BottomLeft, ContentAlignment.BottomCenter, ContentAlignment.BottomRight
                     ' Bottom alignment keeps two pixels above the bottom border.
-                    F2 = CType((Me.Height - BrdSize) - Value_ImageHeight(n) - 2, Int16)
+                    ImageY = CType((Me.Height - BrdSize) - Value_ImageHeight(n) - 2, Int16)
             End Select
             'Calcul de la position de départ en X et Y  si > à 0
-            If F1 < 0 Then F1 = 0
+            If ImageX < 0 Then ImageX = 0
             ' An image larger than the control would get a negative start; it is pinned to the
             ' top-left corner instead and the overflow is cut off at the right or bottom.
-            If F2 < 0 Then F2 = 0
+            If ImageY < 0 Then ImageY = 0
             'Calcul de la position de départ si le Type de bouton est 3D et que nous sommes en Mode 3
             If ((Value_Type = BType.ThreeD) And (n = 2)) Then 'Si le bouton est un 3D
-                F1 = CType(F1 + 1, Int16)
-                F2 = CType(F2 + 1, Int16)
+                ImageX = CType(ImageX + 1, Int16)
+                ImageY = CType(ImageY + 1, Int16)
             End If
 
             ' The image is stretched to the stored width and height, not drawn at its own size.
             ' When those are 0 (no image assigned through the setters yet), nothing visible is
             ' drawn.
-            g.DrawImage(Value_Image(n), New Rectangle(F1, F2, Value_ImageWidth(n), Value_ImageHeight(n)))
+            g.DrawImage(Value_Image(n), New Rectangle(ImageX, ImageY, Value_ImageWidth(n), Value_ImageHeight(n)))
 
         End If
 
@@ -2649,13 +2649,13 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
 
                 ' Sunken look for the pressed state: a black frame around the whole control, then
                 ' a white line one pixel inside along the bottom and right.
-                Dim PenBlack As Pen = New Pen(Color.Black, 1)
-                g.DrawRectangle(PenBlack, 0, 0, Me.Width - 1, Me.Height - 1)
+                Dim SunkenPen As Pen = New Pen(Color.Black, 1)
+                g.DrawRectangle(SunkenPen, 0, 0, Me.Width - 1, Me.Height - 1)
                 ' The same pen is reused with its color changed to white for the inner lines.
-                PenBlack.Color = Color.White
-                g.DrawLine(PenBlack, 1, Me.Height - 2, Me.Width - 2, Me.Height - 2)  'Ligne du bas
-                g.DrawLine(PenBlack, Me.Width - 2, 1, Me.Width - 2, Me.Height - 2)
-                PenBlack.Dispose()
+                SunkenPen.Color = Color.White
+                g.DrawLine(SunkenPen, 1, Me.Height - 2, Me.Width - 2, Me.Height - 2)  'Ligne du bas
+                g.DrawLine(SunkenPen, Me.Width - 2, 1, Me.Width - 2, Me.Height - 2)
+                SunkenPen.Dispose()
             End If
         End If
     End Sub
@@ -2677,38 +2677,38 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             R = New Rectangle(Value_BorderSize(n) \ 2 + 1, Value_BorderSize(n) \ 2 + 1, Me.Width - Value_BorderSize(n) - 3, Me.Height - Value_BorderSize(n) - 3)
         End If
 
-        Dim Pen As Pen
-        ' Each BrdType value needs a case here; otherwise Pen stays Nothing and the lines below
-        ' throw.
+        Dim BorderPen As Pen
+        ' Each BrdType value needs a case here; otherwise BorderPen stays Nothing and the lines
+        ' below throw.
         Select Case Value_BorderType(n)
             Case BrdType.Simple
-                Pen = New Pen(Value_BorderColor(n), Value_BorderSize(n))
+                BorderPen = New Pen(Value_BorderColor(n), Value_BorderSize(n))
             Case BrdType.HatchBrush
-                Dim BrrdPencil As System.Drawing.Drawing2D.HatchBrush                      'Couleur de remplissage en mode NORMAL
+                Dim BorderBrush As System.Drawing.Drawing2D.HatchBrush                     'Couleur de remplissage en mode NORMAL
                 ' As with the fill, the hatch lines use the brush color and the gaps use the
                 ' border color.
-                BrrdPencil = New System.Drawing.Drawing2D.HatchBrush(Value_BorderHatchStyle(n), Value_BorderBrushColor(n), Value_BorderColor(n))
-                Pen = New Pen(BrrdPencil, Value_BorderSize(n))
+                BorderBrush = New System.Drawing.Drawing2D.HatchBrush(Value_BorderHatchStyle(n), Value_BorderBrushColor(n), Value_BorderColor(n))
+                BorderPen = New Pen(BorderBrush, Value_BorderSize(n))
                 ' The pen keeps its own copy of the brush.
-                BrrdPencil.Dispose()
+                BorderBrush.Dispose()
             Case BrdType.Gradiant
                 Dim rect As Rectangle = R
                 ' The gradient rectangle is grown by half the pen width plus one on each side so
                 ' that the blend covers the full thickness of the stroke, not just its centre
                 ' line.
                 rect.Inflate(Value_BorderSize(n) \ 2 + 1, Value_BorderSize(n) \ 2 + 1)
-                Dim BrrdPencil As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Value_BorderColor(n), Value_BorderBrushColor(n), Value_BorderGradiantDegree(n))
-                Pen = New Pen(BrrdPencil, Value_BorderSize(n))
-                BrrdPencil.Dispose()
+                Dim BorderBrush As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Value_BorderColor(n), Value_BorderBrushColor(n), Value_BorderGradiantDegree(n))
+                BorderPen = New Pen(BorderBrush, Value_BorderSize(n))
+                BorderBrush.Dispose()
         End Select
 
 
         ' DashStyle is never Custom here because every setter replaces Custom with Solid, and no
         ' dash pattern is set on this pen.
-        Pen.DashStyle = Value_BorderDashStyle(n)
-        Pen.DashCap = Value_BorderDashCap(n)
+        BorderPen.DashStyle = Value_BorderDashStyle(n)
+        BorderPen.DashCap = Value_BorderDashCap(n)
         ' The stored offset is the integer the setter clamped to -100 to 100.
-        Pen.DashOffset = Value_BorderDashOffset(n)
+        BorderPen.DashOffset = Value_BorderDashOffset(n)
 
         ' A compound array lists band edges as fractions of the pen width, in pairs of start and
         ' end, ascending from 0 to 1. Each pair draws one line within the stroke.
@@ -2716,29 +2716,29 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             Case BrdCompoundArray.Simple
                 ' The default pen alignment is already Center, so the single line straddles the
                 ' inset rectangle like the others.
-                g.DrawRectangle(Pen, R)
+                g.DrawRectangle(BorderPen, R)
             Case BrdCompoundArray.TwoSimple
                 ' Two lines: one 20% and one 50% of the pen width, with a 30% gap between them.
                 ' With BorderSize 10 that gives 2 px, a 3 px gap, then 5 px.
-                Dim t() As Single = New Single() {0.0F, 0.2F, 0.5F, 1.0F}
-                Pen.CompoundArray = t
-                g.DrawRectangle(Pen, R)
+                Dim Bands() As Single = New Single() {0.0F, 0.2F, 0.5F, 1.0F}
+                BorderPen.CompoundArray = Bands
+                g.DrawRectangle(BorderPen, R)
             Case BrdCompoundArray.TwoDoubly
                 ' Four lines of 10%, 20%, 30% and 10% of the width, separated by 10% gaps.
-                Dim t() As Single = New Single() {0.0F, 0.1F, 0.2F, 0.4F, 0.5F, 0.8F, 0.9F, 1.0F}
-                Pen.Alignment = Drawing2D.PenAlignment.Center
-                Pen.CompoundArray = t
-                g.DrawRectangle(Pen, R)
+                Dim Bands() As Single = New Single() {0.0F, 0.1F, 0.2F, 0.4F, 0.5F, 0.8F, 0.9F, 1.0F}
+                BorderPen.Alignment = Drawing2D.PenAlignment.Center
+                BorderPen.CompoundArray = Bands
+                g.DrawRectangle(BorderPen, R)
             Case BrdCompoundArray.FourSimple
                 ' Four lines in thirteenths of the width: bands 0-1, 2-4, 5-8 and 9-13 give line
                 ' widths 1, 2, 3 and 4 with a one-thirteenth gap between each. With BorderSize 13
                 ' each unit is one pixel.
-                Dim t() As Single = New Single() {0.0F, 1 / 13, 2 / 13, 4 / 13, 5 / 13, 8 / 13, 9 / 13, 1.0F}
-                Pen.Alignment = Drawing2D.PenAlignment.Center
-                Pen.CompoundArray = t
-                g.DrawRectangle(Pen, R)
+                Dim Bands() As Single = New Single() {0.0F, 1 / 13, 2 / 13, 4 / 13, 5 / 13, 8 / 13, 9 / 13, 1.0F}
+                BorderPen.Alignment = Drawing2D.PenAlignment.Center
+                BorderPen.CompoundArray = Bands
+                g.DrawRectangle(BorderPen, R)
         End Select
-        Pen.Dispose()
+        BorderPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -2761,11 +2761,11 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
         Dim StringText As String
         StringText = Value_Text(n)
 
-        Dim SSz As SizeF                                        'Stock la taille du texte
+        Dim TextSize As SizeF                                   'Stock la taille du texte
 
         ' The measured size becomes the layout rectangle, so the text is placed by its own extent
         ' and not by the control's text area.
-        SSz = g.MeasureString(StringText, Value_TextFont(n))    'Donne les dimensions en pixel du texte
+        TextSize = g.MeasureString(StringText, Value_TextFont(n))    'Donne les dimensions en pixel du texte
 
         Dim sf As System.Drawing.StringFormat = New System.Drawing.StringFormat
         ' Centring inside a rectangle that is exactly as wide as the measured text barely moves
@@ -2780,9 +2780,9 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 ' Example: width 100 and a measured width of 40.5 give 29.75. Unlike the image,
                 ' text positions are not pinned at 0, so text wider than the control starts left
                 ' of it and is cut off on both sides.
-                PosXText = (Me.Width - SSz.Width) / 2
+                PosXText = (Me.Width - TextSize.Width) / 2
             Case ContentAlignment.TopRight, ContentAlignment.MiddleRight, ContentAlignment.BottomRight
-                PosXText = (Me.Width - BrdSize) - SSz.Width - 2
+                PosXText = (Me.Width - BrdSize) - TextSize.Width - 2
         End Select
 
         Select Case Value_TextAlign(n)
@@ -2790,10 +2790,10 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 PosYText = BrdSize + 1
             Case ContentAlignment.MiddleLeft, ContentAlignment.MiddleCenter, ContentAlignment.MiddleRight
                 ' Vertical centring uses the full control height, ignoring the border.
-                PosYText = (Me.Height - SSz.Height) / 2
+                PosYText = (Me.Height - TextSize.Height) / 2
             Case ContentAlignment.BottomLeft, ContentAlignment.BottomCenter, ContentAlignment.BottomRight
                 ' Bottom alignment keeps two pixels above the bottom border, as for the image.
-                PosYText = (Me.Height - BrdSize) - SSz.Height - 2
+                PosYText = (Me.Height - BrdSize) - TextSize.Height - 2
         End Select
 
         ' The one-pixel sunken shift for a pressed 3D button, matching the image.
@@ -2802,7 +2802,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             PosYText = PosYText + 1
         End If
 
-        Dim rectf As RectangleF = New RectangleF(PosXText, PosYText, SSz.Width, SSz.Height) 'Rentre dans un rectangle le texte a afficher 
+        Dim rectf As RectangleF = New RectangleF(PosXText, PosYText, TextSize.Width, TextSize.Height) 'Rentre dans un rectangle le texte a afficher 
 
         ' A new brush in the slot's text color is made for each draw.
         Dim TextBrush As New SolidBrush(Value_TextColor(n))
