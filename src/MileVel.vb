@@ -2642,7 +2642,6 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
                 g.DrawLine(PenGray, 0, Me.Height - 1, Me.Width - 1, Me.Height - 1)                  'Ligne du bas
                 g.DrawLine(PenGray, Me.Width - 2, 0, Me.Width - 2, Me.Height - 1)
                 g.DrawLine(PenGray, Me.Width - 1, 0, Me.Width - 1, Me.Height - 1)
-                g.DrawLine(PenGray, Me.Width - 2, 0, Me.Width - 2, Me.Height - 1)
                 PenGray.Dispose()
 
             Else                                                    'Le bouton est enfoncé
