@@ -1183,7 +1183,7 @@ Option Strict On
     End Property
     <System.ComponentModel.Category("Remplissage"), _
          System.ComponentModel.Description("Image à afficher dans le bouton quelque soit son mode. - Image en cours.")> _
-    Public Overridable Property Image() As Image
+    Public Overridable Shadows Property Image() As Image
         Get
             Return Value_ImageG
         End Get
@@ -1212,7 +1212,7 @@ Option Strict On
 
     <System.ComponentModel.Category("Remplissage"), _
            System.ComponentModel.Description("Alignement de l'image à afficher dans le bouton quelque soit son mode. - Alignement en cours.")> _
-    Public Overridable Property ImageAlign() As System.Drawing.ContentAlignment
+    Public Overridable Shadows Property ImageAlign() As System.Drawing.ContentAlignment
         Get
             Return Value_ImageAlignG
         End Get
@@ -2676,7 +2676,7 @@ System.ComponentModel.Description("Détermine la hauteur de l'image affichée su
             R = New Rectangle(Value_BorderSize(n) \ 2 + 1, Value_BorderSize(n) \ 2 + 1, Me.Width - Value_BorderSize(n) - 3, Me.Height - Value_BorderSize(n) - 3)
         End If
 
-        Dim BorderPen As Pen
+        Dim BorderPen As Pen = Nothing
         ' Each BrdType value needs a case here; otherwise BorderPen stays Nothing and the lines
         ' below throw.
         Select Case Value_BorderType(n)
